@@ -395,7 +395,7 @@ End Class
     End Function
 
     Public Function IndexOf(ByVal item As SNMPMonitorConfiguration) As Integer Implements System.Collections.Generic.IList(Of SNMPMonitorConfiguration).IndexOf
-
+        Return SNMPMonitorArray.IndexOf(item)
     End Function
 
     ''' <summary>
@@ -846,7 +846,7 @@ End Class
     End Property
 
     Public Function IndexOf(ByVal Item As DiscoveredDevice) As Integer
-
+        Return DeviceSettingsArray.IndexOf(Item)
     End Function
 
     Public Function Contains(ByVal Item As DiscoveredDevice) As Boolean Implements System.Collections.Generic.ICollection(Of DiscoveredDevice).Contains
@@ -937,8 +937,26 @@ End Class
         DeviceSettingsArray(Index) = inDeviceSettings
 
     End Sub
+    ''' <summary>
+    ''' Same 2-row layout as SnmpMonitorList.getList: row 0 the IPAddress as decimal text (the
+    ''' key of Find and Save), row 1 the DNSName; an empty list returns a 1x1 array holding Nothing.
+    ''' </summary>
     Public Function getList() As Array
 
+        Dim a(0, 0) As String
+        If DeviceSettingsArray.Count > 0 Then
+            ReDim a(1, DeviceSettingsArray.Count - 1)
+            Dim i As Long
+
+            For i = 0 To DeviceSettingsArray.Count - 1
+                a(0, i) = DeviceSettingsArray(i).IPAddress
+                a(1, i) = DeviceSettingsArray(i).DNSName
+            Next
+        Else
+            ReDim a(0, 0)
+        End If
+
+        Return a
     End Function
     ''' <summary>
     ''' Matches on the decimal text of each device's Long IPAddress, so the argument must be in
