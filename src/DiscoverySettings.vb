@@ -838,7 +838,7 @@ End Class
         DeviceSettingsArray = New List(Of DiscoveredDevice)
     End Sub
 
-#Region "ILIst"
+#Region "IList"
     Public ReadOnly Property IsReadOnly() As Boolean Implements System.Collections.Generic.ICollection(Of DiscoveredDevice).IsReadOnly
         Get
             Return False
